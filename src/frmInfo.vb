@@ -611,7 +611,7 @@ Friend Class frmInfo
 
         ' Seeded from the seconds since midnight, so the value is a positive integer of up to nine
         ' digits.
-        Randomize(Timer)
+        Randomize(Microsoft.VisualBasic.Timer)
         DataBaseName = CStr(CInt(100000000 * Rnd() + 1))
         ' OpenSubKey returns Nothing when the key is missing, and the method stops there.
         RegUser = Registry.Users.OpenSubKey(".Default\Software\IXNOREL", True)
@@ -785,7 +785,7 @@ Friend Class frmInfo
                 ' The first letter of the node key picks the group, so child keys must start with
                 ' their parent's key. Clicking the group nodes "T" and "M" themselves matches no
                 ' inner case and leaves the list empty.
-                Select Case Left(TVFiles.SelectedItem.Key, 1)
+                Select Case Microsoft.VisualBasic.Left(TVFiles.SelectedItem.Key, 1)
                     Case "S"
                         DisplayFilesInfo(GBasicGBGlobal_definst.GB.ConcatDirectoryFile(GBasicGBGlobal_definst.GB.G7Path, "Message"), "*.MDB")
                     Case "T"

@@ -498,12 +498,12 @@ Partial Class frmInfo
 		Me.LVFiles.Name = "LVFiles"
 		Me.LVFiles.OcxState = CType(resources.GetObject("LVFiles.OcxState"), System.Windows.Forms.AxHost.State)
 		Me.LVFiles.View = System.Windows.Forms.View.Details
-		Me.LVFiles.ColumnHeaders.Add(, , "File", 140)
-		Me.LVFiles.ColumnHeaders.Add(, , "Version", 80)
+		Me.LVFiles.ColumnHeaders.Add(, , "File", 130)
+		Me.LVFiles.ColumnHeaders.Add(, , "Version", 70)
 		Me.LVFiles.ColumnHeaders.Add(, , "State", 70)
-		Me.LVFiles.ColumnHeaders.Add(, , "Attributes", 70)
+		Me.LVFiles.ColumnHeaders.Add(, , "Attributes", 65)
 		Me.LVFiles.ColumnHeaders.Add(, , "Size", 70)
-		Me.LVFiles.ColumnHeaders.Add(, , "Date", 130)
+		Me.LVFiles.ColumnHeaders.Add(, , "Date", 100)
 		Me.LVFiles.Size = New System.Drawing.Size(527, 384)
 		Me.LVFiles.TabIndex = 15
 		'

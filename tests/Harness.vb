@@ -108,7 +108,8 @@ Module Harness
                         seen.Add(dialog.Text)
                         Dim owner As Object = FieldOf(dialog, "owner")
                         CType(FieldOf(owner, "fileNameComboBox"), ComboBox).Text = CStr(answer)
-                        CType(FieldOf(owner, "openSaveButton"), Button).PerformClick()
+                        ' Later, so that this tick ends and the next can answer a dialog that the click opens.
+                        dialog.BeginInvoke(New Action(AddressOf CType(FieldOf(owner, "openSaveButton"), Button).PerformClick))
                     End If
                 Next
             End Sub

@@ -493,7 +493,7 @@ Friend Class frmInfo
                             ' list currently shown is written once.
                             If Me.chkAll.CheckState = CheckState.Checked Then
                                 i = i + 1
-                                If i > TVFiles.Nodes.Count - 1 Then Exit Do
+                                If i > TVFiles.Nodes.Count Then Exit Do
                                 TVFiles.Nodes.Item(i).Selected = True
                                 TVFiles_ClickEvent(TVFiles, New EventArgs)
                             End If

@@ -82,8 +82,7 @@ Namespace GBasic
 
         ' A path of G7.ini [Paths], relative to G7Path; G7Path where it is not set.
         Friend Function PathFromConfig(ByVal key As String) As String
-            Dim value As String = ""
-            Config.ReadString("Paths", key, "", value, False)
+            Dim value As String = Config.Value("Paths", key)
             If value = "" Then Return mG7Path
             If Path.IsPathRooted(value) Then Return ConcatDirectoryFile(value, "")
             Return ConcatDirectoryFile(mG7Path, value)
@@ -142,9 +141,7 @@ Namespace GBasic
         End Property
 
         Friend Function Setting(ByVal section As String, ByVal key As String) As String
-            Dim value As String = ""
-            Config.ReadString(section, key, "", value, False)
-            Return value
+            Return Config.Value(section, key)
         End Function
 
         ' The serial number of HKEY_USERS\.Default\Software\IXNOREL; a new random one is stored where
@@ -257,6 +254,12 @@ Namespace GBasic
             Return True
         End Function
 
+        Friend Function Value(ByVal section As String, ByVal key As String) As String
+            Dim result As String = ""
+            ReadString(section, key, "", result, False)
+            Return result
+        End Function
+
         Friend Sub WriteString(ByVal section As String, ByVal key As String, ByVal value As String)
             Dim all As List(Of String) = Lines()
             Dim sectionEnd As Integer
@@ -278,6 +281,10 @@ Namespace GBasic
                 If line.Trim().StartsWith("[") Then result.Add(line.Trim().Trim("["c, "]"c).Trim())
             Next
             Return result
+        End Function
+
+        Friend Function HasSection(ByVal section As String) As Boolean
+            Return Sections().Exists(Function(s) String.Compare(s, section, True) = 0)
         End Function
     End Class
 

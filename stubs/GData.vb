@@ -48,9 +48,7 @@ Namespace GData
         End Function
 
         Friend Function Setting(ByVal section As String, ByVal key As String) As String
-            Dim value As String = ""
-            Config.ReadString(section, key, "", value, False)
-            Return value
+            Return Config.Value(section, key)
         End Function
 
         Public Function GetLanguageString(ByVal language As GDeclaration.EListLanguage) As String
@@ -108,7 +106,7 @@ Namespace GData
 
         Public Shared Function FindProfileOfCurrentCashDesk() As GSiteProfile
             Dim cashDesk As GCashDesk = GCashDesk.GetCurrentCashDesk()
-            If cashDesk Is Nothing OrElse Not GDGlobal.Instance.Config.Sections().Exists(Function(s) String.Compare(s, "SiteProfile " & cashDesk.Profile, True) = 0) Then Return Nothing
+            If cashDesk Is Nothing OrElse Not GDGlobal.Instance.Config.HasSection("SiteProfile " & cashDesk.Profile) Then Return Nothing
             Return New GSiteProfile With {.Code = cashDesk.Profile, .Label = GDGlobal.Instance.Setting("SiteProfile " & cashDesk.Profile, "Label")}
         End Function
     End Class

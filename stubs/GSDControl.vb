@@ -22,7 +22,7 @@ Namespace GSDControl
         Public Function Init() As Boolean
             Dim data As GGData = GDGlobal.Instance
             bSDControl = data.Setting("SDControl", "Enabled") = "1"
-            Return data.Config.Sections().Exists(Function(s) String.Compare(s, "SDControl", True) = 0)
+            Return data.Config.HasSection("SDControl")
         End Function
     End Class
 
@@ -45,7 +45,7 @@ Namespace GSDControl
 
         Public Function Find(ByVal domain As Short) As Boolean
             Dim section As String = "SkiDomain " & domain
-            If Not GDGlobal.Instance.Config.Sections().Exists(Function(s) String.Compare(s, section, True) = 0) Then Return False
+            If Not GDGlobal.Instance.Config.HasSection(section) Then Return False
             SDLabel = GDGlobal.Instance.Setting(section, "Label")
             SDCompanyID = GDGlobal.Instance.Setting(section, "CompanyID")
             Return True

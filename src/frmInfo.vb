@@ -458,7 +458,7 @@ Friend Class frmInfo
                 BasicFile.Path = efd.FileName
                 bExist = BasicFile.IsAccessible(False)
                 If bExist Then
-                    bOk = GUI.GMessageBox.Question(GGlobal.MMessage.FindMessage(1, EMessage.EMmsgFileExist), GGlobal.MMessage.FindMessage(1, EMessage.EMmsgtitleFileExist), MsgBoxStyle.OkOnly) = MsgBoxResult.No
+                    bOk = GUI.GMessageBox.Question(GGlobal.MMessage.FindMessage(1, EMessage.EMmsgFileExist), GGlobal.MMessage.FindMessage(1, EMessage.EMmsgtitleFileExist), MsgBoxStyle.YesNo) = MsgBoxResult.No
                 Else
                     bOk = False
                 End If
@@ -501,16 +501,16 @@ Friend Class frmInfo
                                 If item IsNot Nothing Then
                                     Line.Value = item.Text
                                     j = 1
-                                    ' Subitems are read from 1 until one is empty or cannot be
-                                    ' read. Columns after the first empty one are not written for
-                                    ' that row.
+                                    ' Subitems are read from 1 up to the last column; an empty or
+                                    ' unreadable one is written as an empty field, so every row has
+                                    ' one field per column.
                                     Do
                                         subText = ""
                                         Try
                                             subText = item.SubItems(j)
                                         Catch ex As Exception
                                         End Try
-                                        If subText = "" Then Exit Do
+                                        If j >= LVFiles.ColumnHeaders.Count Then Exit Do
                                         Line.Value = Line.Value & ";" & subText
                                         j = j + 1
                                     Loop
@@ -622,6 +622,7 @@ Friend Class frmInfo
         End If
 
         RegUser.SetValue("LockKey", DataBaseName)
+        RegUser.Close()
         Dim LockKey As GBString = New GBString()
         ' The key is reread through GB so the label shows what the rest of the program reads.
         If GBasicGBGlobal_definst.GB.LockKey(LockKey) = True Then lblKey.Text = LockKey.Value
@@ -992,17 +993,21 @@ Friend Class frmInfo
     Private Property FlexibleAutomaticUpdate() As Boolean
         Get
             ' Only the presence of the value counts as enabled; its content is not checked.
-            Return GetWindowsRunKey(False).GetValue(RegValueFlexibleUpdate) IsNot Nothing
+            Using key As RegistryKey = GetWindowsRunKey(False)
+                Return key.GetValue(RegValueFlexibleUpdate) IsNot Nothing
+            End Using
         End Get
         Set(ByVal value As Boolean)
-            If value Then
-                Dim exePath As String = System.IO.Path.Combine(GGBasic.GetExePath, "GUICheckUpdate.exe")
-                ' The value stored is the quoted exe path followed by the argument, e.g.
-                ' "C:\App\GUICheckUpdate.exe" batch.
-                GetWindowsRunKey(True).SetValue(RegValueFlexibleUpdate, """" + exePath + """ batch")
-            Else
-                GetWindowsRunKey(True).DeleteValue(RegValueFlexibleUpdate)
-            End If
+            Using key As RegistryKey = GetWindowsRunKey(True)
+                If value Then
+                    Dim exePath As String = System.IO.Path.Combine(GGBasic.GetExePath, "GUICheckUpdate.exe")
+                    ' The value stored is the quoted exe path followed by the argument, e.g.
+                    ' "C:\App\GUICheckUpdate.exe" batch.
+                    key.SetValue(RegValueFlexibleUpdate, """" + exePath + """ batch")
+                Else
+                    key.DeleteValue(RegValueFlexibleUpdate)
+                End If
+            End Using
         End Set
     End Property
 

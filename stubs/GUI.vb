@@ -52,7 +52,7 @@ Namespace GUI
 
     Public Class GMessageBox
         Public Shared Function Question(ByVal message As String, ByVal title As String, ByVal style As MsgBoxStyle) As MsgBoxResult
-            Return MsgBox(message, style Or MsgBoxStyle.YesNo Or MsgBoxStyle.Question, title)
+            Return MsgBox(message, style Or MsgBoxStyle.Question, title)
         End Function
 
         Public Shared Sub Exclamation(ByVal message As String, ByVal title As String)

@@ -83,6 +83,12 @@ Namespace MSComctlLib
             End Get
         End Property
 
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return list.Columns.Count
+            End Get
+        End Property
+
         ''' <summary>Width is in pixels.</summary>
         Public Function Add(Optional ByVal Index As Object = Nothing, Optional ByVal Key As Object = Nothing, Optional ByVal Text As Object = Nothing, Optional ByVal Width As Object = Nothing) As ColumnHeader
             Dim column As New ColumnHeader

@@ -61,11 +61,14 @@ Public Class FilesTests
             Dim seen = WithDialogs(Sub() form.cmdExport.PerformClick(), csv, DialogResult.OK)
             Assert.Equal("Export: Export done", seen(1))
             Assert.Equal({&HFF, &HFE}, File.ReadAllBytes(csv).Take(2).Select(Function(b) CInt(b)))
-            Assert.Equal({"File;Version;State;Attributes;Size;Date", "gmguiinfo.mdb"}, File.ReadAllLines(csv, Text.Encoding.Unicode))
+            ' Every column is written, the empty Version and State included.
+            Dim row As String = Listed(form).Single().Replace("|", ";")
+            Assert.Matches("^gmguiinfo\.mdb;;;;[0-9 ]+;\S", row)
+            Assert.Equal({"File;Version;State;Attributes;Size;Date", row}, File.ReadAllLines(csv, Text.Encoding.Unicode))
 
             seen = WithDialogs(Sub() form.cmdExport.PerformClick(), csv, DialogResult.OK, DialogResult.Yes, DialogResult.OK)
             Assert.Equal("File exists: The file already exists. Append to it?", seen(2))
-            Assert.Equal({"File;Version;State;Attributes;Size;Date", "gmguiinfo.mdb", "gmguiinfo.mdb"}, File.ReadAllLines(csv, Text.Encoding.Unicode))
+            Assert.Equal({"File;Version;State;Attributes;Size;Date", row, row}, File.ReadAllLines(csv, Text.Encoding.Unicode))
         End Using
     End Sub
 
@@ -81,6 +84,6 @@ Public Class FilesTests
             form.chkAll.Checked = True
             WithDialogs(Sub() form.cmdExport.PerformClick(), csv, DialogResult.OK)
         End Using
-        Assert.Equal({"File;Version;State;Attributes;Size;Date", "gmguiinfo.mdb", "g7data.ini", "site.ini", "model.ini"}, File.ReadAllLines(csv, Text.Encoding.Unicode))
+        Assert.Equal({"File", "gmguiinfo.mdb", "g7data.ini", "site.ini", "model.ini"}, File.ReadAllLines(csv, Text.Encoding.Unicode).Select(Function(line) line.Split(";"c)(0)))
     End Sub
 End Class

@@ -101,8 +101,7 @@ Namespace AxMSComctlLib
             End Function
 
             Private Function ColumnText(ByVal item As Object) As String
-                Dim subItems = DirectCast(item, ListViewItem).SubItems
-                Return If(column < subItems.Count, subItems(column).Text, "")
+                Return DirectCast(item, MSComctlLib.ListItem).SubItems(column)
             End Function
         End Class
 

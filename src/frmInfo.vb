@@ -505,12 +505,12 @@ Friend Class frmInfo
                                     ' unreadable one is written as an empty field, so every row has
                                     ' one field per column.
                                     Do
+                                        If j >= LVFiles.ColumnHeaders.Count Then Exit Do
                                         subText = ""
                                         Try
                                             subText = item.SubItems(j)
                                         Catch ex As Exception
                                         End Try
-                                        If j >= LVFiles.ColumnHeaders.Count Then Exit Do
                                         Line.Value = Line.Value & ";" & subText
                                         j = j + 1
                                     Loop

@@ -105,9 +105,6 @@ Friend Class frmInfo
     Private Title As String
     Private bComponentsLoaded As Boolean
     Private DTAVer As String = String.Empty
-    ''' <summary>
-    ''' MyDomain is 1, the same domain as the literal 1 used in the other lookups.
-    ''' </summary>
     Private Function GetMessage(ByVal code As EMessage) As String
         Return GGlobal.MMessage.FindMessage(MyDomain, code)
     End Function
@@ -168,9 +165,9 @@ Friend Class frmInfo
     Private Sub LoadMessages()
 
         ' Title
-        Title = GGPLApplication_definst.GetProductName() & " - " & GGlobal.MMessage.FindMessage(1, EMessage.EMCaption) & " " & GBasicCS.GG7.GetAppInstallVersion()
+        Title = GGPLApplication_definst.GetProductName() & " - " & GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMCaption) & " " & GBasicCS.GG7.GetAppInstallVersion()
         cmdQuit.Text = GUIGUIGlobal_definst.GU.Translator.GetGlobalMessage(GUI.GDeclaration.EGGUIDglobalMessages.EGQuit)
-        cmdExport.Text = GGlobal.MMessage.FindMessage(1, EMessage.EMcmdExport)
+        cmdExport.Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMcmdExport)
 
         ' Menu item and context menu
         cmdSaveAs.Text = GUIGUIGlobal_definst.GU.Translator.GetGlobalMessage(GUI.GDeclaration.EGGUIDglobalMessages.EGSaveAs)
@@ -178,44 +175,44 @@ Friend Class frmInfo
 
         ' Key
         frmLock.Text = ""
-        Me.SSTab1.TabPages.Item(CTABKey).Text = GGlobal.MMessage.FindMessage(1, EMessage.EMtabKey)
-        Me.lblComment.Text = GGlobal.MMessage.FindMessage(1, EMessage.EMlblComment)
+        Me.SSTab1.TabPages.Item(CTABKey).Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMtabKey)
+        Me.lblComment.Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblComment)
         Me.lblKey.Text = ""
 
         ' Dongle
-        fraDongle.Text = GGlobal.MMessage.FindMessage(1, EMessage.EfraDongle)
-        lblDongleID.Text = GGlobal.MMessage.FindMessage(1, EMessage.ElblDongleID)
-        lblCompanyID.Text = GGlobal.MMessage.FindMessage(1, EMessage.ElblCompanyID)
+        fraDongle.Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EfraDongle)
+        lblDongleID.Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.ElblDongleID)
+        lblCompanyID.Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.ElblCompanyID)
         ' Index 0 and 1 are assigned to the option buttons in the designer.
-        Me.optDongleType(0).Text = GGlobal.MMessage.FindMessage(1, EMessage.EoptDongleWithSale)
-        Me.optDongleType(1).Text = GGlobal.MMessage.FindMessage(1, EMessage.EoptDongleWithoutSale)
+        Me.optDongleType(0).Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EoptDongleWithSale)
+        Me.optDongleType(1).Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EoptDongleWithoutSale)
 
         Me.SSTab1.TabPages.Item(CTABSoftware).Text = GGPLApplication_definst.GetProductName()
-        Me.lstViewSoftware.Columns(0).Text = GGlobal.MMessage.FindMessage(1, EMessage.EMlblSProperties)
-        Me.lstViewSoftware.Columns(1).Text = GGlobal.MMessage.FindMessage(1, EMessage.EMlblSValue)
+        Me.lstViewSoftware.Columns(0).Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblSProperties)
+        Me.lstViewSoftware.Columns(1).Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblSValue)
 
-        Me.SSTab1.TabPages.Item(CTABWindows).Text = GGlobal.MMessage.FindMessage(1, EMessage.EMtabWindows)
-        Me.cmdSysInfo.Text = GGlobal.MMessage.FindMessage(1, EMessage.EMcmdSystemPanel)
+        Me.SSTab1.TabPages.Item(CTABWindows).Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMtabWindows)
+        Me.cmdSysInfo.Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMcmdSystemPanel)
 
-        Me.SSTab1.TabPages.Item(CTABODBC).Text = GGlobal.MMessage.FindMessage(1, EMessage.EMtabODBC)
-        Me.cmdODBCPanel.Text = GGlobal.MMessage.FindMessage(1, EMessage.EMcmdODBCPanel)
+        Me.SSTab1.TabPages.Item(CTABODBC).Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMtabODBC)
+        Me.cmdODBCPanel.Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMcmdODBCPanel)
 
-        Me.SSTab1.TabPages.Item(CTABFiles).Text = GGlobal.MMessage.FindMessage(1, EMessage.EMtabFiles)
+        Me.SSTab1.TabPages.Item(CTABFiles).Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMtabFiles)
         ' The ActiveX ColumnHeaders collection starts at 1, while lstViewSoftware.Columns above
         ' starts at 0.
-        Me.LVFiles.ColumnHeaders(1).Text = GGlobal.MMessage.FindMessage(1, EMessage.EMlblFFile)
-        Me.LVFiles.ColumnHeaders(2).Text = GGlobal.MMessage.FindMessage(1, EMessage.EMlblFVersion)
-        Me.LVFiles.ColumnHeaders(3).Text = GGlobal.MMessage.FindMessage(1, EMessage.EMlblSState)
-        Me.LVFiles.ColumnHeaders(4).Text = GGlobal.MMessage.FindMessage(1, EMessage.EMlblFAttr)
-        Me.LVFiles.ColumnHeaders(5).Text = GGlobal.MMessage.FindMessage(1, EMessage.EMlblFSize)
-        Me.LVFiles.ColumnHeaders(6).Text = GGlobal.MMessage.FindMessage(1, EMessage.EMlblFDate)
-        Me.chkAll.Text = GGlobal.MMessage.FindMessage(1, EMessage.EMchkAll)
+        Me.LVFiles.ColumnHeaders(1).Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFFile)
+        Me.LVFiles.ColumnHeaders(2).Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFVersion)
+        Me.LVFiles.ColumnHeaders(3).Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblSState)
+        Me.LVFiles.ColumnHeaders(4).Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFAttr)
+        Me.LVFiles.ColumnHeaders(5).Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFSize)
+        Me.LVFiles.ColumnHeaders(6).Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFDate)
+        Me.chkAll.Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMchkAll)
 
-        Me.SSTab1.TabPages.Item(CTABDiagnostics).Text = GGlobal.MMessage.FindMessage(1, EMessage.EMtabDiagnostics)
-        frmLanguage.Text = GGlobal.MMessage.FindMessage(1, EMessage.EMfrmLanguage)
-        Me.chkNewCashDesk.Text = GGlobal.MMessage.FindMessage(1, EMessage.ENewCashDesk)
-        Me.cmdCreateQuickLaunchShorcut.Text = GGlobal.MMessage.FindMessage(1, EMessage.AddShorcutTraceCompilation)
-        Me.chkAutomaticUpdate.Text = GGlobal.MMessage.FindMessage(1, EMessage.AutomaticUpdate)
+        Me.SSTab1.TabPages.Item(CTABDiagnostics).Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMtabDiagnostics)
+        frmLanguage.Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMfrmLanguage)
+        Me.chkNewCashDesk.Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.ENewCashDesk)
+        Me.cmdCreateQuickLaunchShorcut.Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.AddShorcutTraceCompilation)
+        Me.chkAutomaticUpdate.Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.AutomaticUpdate)
         ' Other languages keep the English text set in the designer.
         If GBasicGBGlobal_definst.GB.IsLanguageFrench Then
             cmdRepairRegistry.Text = "Réparer Autorisations Base Registre"
@@ -252,7 +249,7 @@ Friend Class frmInfo
         If (GBasicGBGlobal_definst.GB.LockKey(LockKey) = True) Then
             Me.lblKey.Text = LockKey.Value
         Else
-            Me.lblKey.Text = GGlobal.MMessage.FindMessage(1, EMessage.EMCantReadSerialnumber)
+            Me.lblKey.Text = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMCantReadSerialnumber)
         End If
         ' The key is copied to the clipboard each time the tab is shown, and kept after the
         ' program exits. Clipboard errors are ignored so the tab still loads.
@@ -298,12 +295,12 @@ Friend Class frmInfo
 
         Me.lstViewSoftware.Items.Clear()
 
-        AddPropertyValue(GGlobal.MMessage.FindMessage(1, EMessage.EMlblSVersion), GBasicCS.GG7.GetAppInstallVersion())
-        AddPropertyValue(GGlobal.MMessage.FindMessage(1, EMessage.EMlblSInstallDate), GBasicCS.GG7.GetAppInstallDate())
-        AddPropertyValue(GGlobal.MMessage.FindMessage(1, EMessage.EMtabKey), LockKey.Value)
-        AddPropertyValue(GGlobal.MMessage.FindMessage(1, EMessage.AutomaticUpdate), GUIGUIGlobal_definst.GU.Translator.GetGlobalMessage(CType(IIf(Me.FlexibleAutomaticUpdate, GUI.GDeclaration.EGGUIDglobalMessages.EGOUI, GUI.GDeclaration.EGGUIDglobalMessages.EGNON), GUI.GDeclaration.EGGUIDglobalMessages)))
-        AddPropertyValue(GGlobal.MMessage.FindMessage(1, EMessage.EMlblSActiveLanguage), GBasicGBGlobal_definst.GB.Language)
-        AddPropertyValue(GGlobal.MMessage.FindMessage(1, EMessage.EMlblSActiveSeason), GBasicGBGlobal_definst.GB.ActiveSeasonCode & " - " & GBasicGBGlobal_definst.GB.ActiveSeasonLabel)
+        AddPropertyValue(GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblSVersion), GBasicCS.GG7.GetAppInstallVersion())
+        AddPropertyValue(GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblSInstallDate), GBasicCS.GG7.GetAppInstallDate())
+        AddPropertyValue(GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMtabKey), LockKey.Value)
+        AddPropertyValue(GGlobal.MMessage.FindMessage(MyDomain, EMessage.AutomaticUpdate), GUIGUIGlobal_definst.GU.Translator.GetGlobalMessage(CType(IIf(Me.FlexibleAutomaticUpdate, GUI.GDeclaration.EGGUIDglobalMessages.EGOUI, GUI.GDeclaration.EGGUIDglobalMessages.EGNON), GUI.GDeclaration.EGGUIDglobalMessages)))
+        AddPropertyValue(GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblSActiveLanguage), GBasicGBGlobal_definst.GB.Language)
+        AddPropertyValue(GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblSActiveSeason), GBasicGBGlobal_definst.GB.ActiveSeasonCode & " - " & GBasicGBGlobal_definst.GB.ActiveSeasonLabel)
         If GGSD IsNot Nothing AndAlso GGSD.bSDControl Then
             Dim domainsList As Short()
             Dim IssuingCompany As GACSkiCompany
@@ -317,7 +314,7 @@ Friend Class frmInfo
                     SkiD = New GACSkiDomain
                     If SkiD.Find(domaine) = True Then
                         If bFirstSdLine Then
-                            AddPropertyValue(GGlobal.MMessage.FindMessage(1, EMessage.EIssuingCompany), SkiD.SDLabel & " (" & SkiD.SDCompanyID & ")")
+                            AddPropertyValue(GGlobal.MMessage.FindMessage(MyDomain, EMessage.EIssuingCompany), SkiD.SDLabel & " (" & SkiD.SDCompanyID & ")")
                             bFirstSdLine = False
                         Else
                             AddPropertyValue(" ", SkiD.SDLabel & " (" & SkiD.SDCompanyID & ")")
@@ -331,10 +328,10 @@ Friend Class frmInfo
             End If
         End If
         If (CashDesk IsNot Nothing) Then
-            AddPropertyValue(GGlobal.MMessage.FindMessage(1, EMessage.EMlblSCashDesk), CashDesk.Code.Value & " - " & CashDesk.Label.Value)
+            AddPropertyValue(GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblSCashDesk), CashDesk.Code.Value & " - " & CashDesk.Label.Value)
             Dim profile = GSiteProfile.FindProfileOfCurrentCashDesk()
             If profile IsNot Nothing Then
-                AddPropertyValue(GGlobal.MMessage.FindMessage(1, EMessage.SiteProfile), profile.Code & " - " & profile.Label)
+                AddPropertyValue(GGlobal.MMessage.FindMessage(MyDomain, EMessage.SiteProfile), profile.Code & " - " & profile.Label)
             End If
         Else
             AddPropertyValue(GetMessage(EMessage.EMlblSCashDesk), GetMessage(EMessage.UnknownCashDesk))
@@ -342,18 +339,18 @@ Friend Class frmInfo
 
         SkipLine()
 
-        AddPropertyValue(GGlobal.MMessage.FindMessage(1, EMessage.EMlblSG7PATH), GBasicGBGlobal_definst.GB.G7Path)
-        AddPropertyValue(GGlobal.MMessage.FindMessage(1, EMessage.EMlblSGPATH), GBasicGBGlobal_definst.GB.GPath)
-        AddPropertyValue(GGlobal.MMessage.FindMessage(1, EMessage.EMlblSGCurrentPATH), GBasicGBGlobal_definst.GB.GCurrentPath)
+        AddPropertyValue(GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblSG7PATH), GBasicGBGlobal_definst.GB.G7Path)
+        AddPropertyValue(GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblSGPATH), GBasicGBGlobal_definst.GB.GPath)
+        AddPropertyValue(GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblSGCurrentPATH), GBasicGBGlobal_definst.GB.GCurrentPath)
         If GD IsNot Nothing Then
-            AddPropertyValue(GGlobal.MMessage.FindMessage(1, EMessage.EMlblSGSharedPATH), GD.GSharedPath)
+            AddPropertyValue(GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblSGSharedPATH), GD.GSharedPath)
         End If
 
         ' Display path of current cashdesk
         If CashDesk IsNot Nothing Then
             ' The network path row is added only when the path is not empty.
             If CashDesk.NetworkPath.Value <> "" Then
-                AddPropertyValue(GGlobal.MMessage.FindMessage(1, EMessage.NetworkPath), CashDesk.NetworkPath.Value)
+                AddPropertyValue(GGlobal.MMessage.FindMessage(MyDomain, EMessage.NetworkPath), CashDesk.NetworkPath.Value)
             End If
 
             Dim databases = New List(Of DBInfo)
@@ -373,14 +370,14 @@ Friend Class frmInfo
                 AddPropertyValue(database.Name, database.Db)
                 If database.HasPhotoPath Then
                     Dim str As String
-                    str = database.Name + " (" & GGlobal.MMessage.FindMessage(1, EMessage.Photo) & ")"
+                    str = database.Name + " (" & GGlobal.MMessage.FindMessage(MyDomain, EMessage.Photo) & ")"
                     AddPropertyValue(str, database.PhotoPath)
                 End If
             Next
         End If
 
         If Not String.IsNullOrEmpty(ControlInfo) Then
-            AddPropertyValue(GGlobal.MMessage.FindMessage(1, EMessage.ControlData), ControlInfo)
+            AddPropertyValue(GGlobal.MMessage.FindMessage(MyDomain, EMessage.ControlData), ControlInfo)
         End If
 
         lstViewSoftware.AutoResizeColumn(0, ColumnHeaderAutoResizeStyle.ColumnContent)
@@ -403,20 +400,20 @@ Friend Class frmInfo
         ' Keys must be unique in the tree, so the old nodes are cleared before the fixed set is
         ' added again.
         Me.TVFiles.Nodes.Clear()
-        Me.TVFiles.Nodes.Add(, , "S", GGlobal.MMessage.FindMessage(1, EMessage.EMlblFMessages))
-        Me.TVFiles.Nodes.Add(, , "T", GGlobal.MMessage.FindMessage(1, EMessage.EMlblFData))
-        Me.TVFiles.Nodes.Add("T", MSComctlLib.TreeRelationshipConstants.tvwChild, "TA", GGlobal.MMessage.FindMessage(1, EMessage.EMlblFAdmin))
-        Me.TVFiles.Nodes.Add("T", MSComctlLib.TreeRelationshipConstants.tvwChild, "TB", GGlobal.MMessage.FindMessage(1, EMessage.EMlblFLocalDB))
-        Me.TVFiles.Nodes.Add("T", MSComctlLib.TreeRelationshipConstants.tvwChild, "TN", GGlobal.MMessage.FindMessage(1, EMessage.EMlblFLocalINI))
-        Me.TVFiles.Nodes.Add("T", MSComctlLib.TreeRelationshipConstants.tvwChild, "TD", GGlobal.MMessage.FindMessage(1, EMessage.EMlblFDB))
-        Me.TVFiles.Nodes.Add("T", MSComctlLib.TreeRelationshipConstants.tvwChild, "TI", GGlobal.MMessage.FindMessage(1, EMessage.EMlblFINI))
-        Me.TVFiles.Nodes.Add("T", MSComctlLib.TreeRelationshipConstants.tvwChild, "TW", GGlobal.MMessage.FindMessage(1, EMessage.EMlblFWordDB))
-        Me.TVFiles.Nodes.Add(, , "M", GGlobal.MMessage.FindMessage(1, EMessage.EMlblFModels))
-        Me.TVFiles.Nodes.Add("M", MSComctlLib.TreeRelationshipConstants.tvwChild, "MA", GGlobal.MMessage.FindMessage(1, EMessage.EMlblFAdmin))
-        Me.TVFiles.Nodes.Add("M", MSComctlLib.TreeRelationshipConstants.tvwChild, "MB", GGlobal.MMessage.FindMessage(1, EMessage.EMlblFLocalDB))
-        Me.TVFiles.Nodes.Add("M", MSComctlLib.TreeRelationshipConstants.tvwChild, "MN", GGlobal.MMessage.FindMessage(1, EMessage.EMlblFLocalINI))
-        Me.TVFiles.Nodes.Add("M", MSComctlLib.TreeRelationshipConstants.tvwChild, "MD", GGlobal.MMessage.FindMessage(1, EMessage.EMlblFDB))
-        Me.TVFiles.Nodes.Add("M", MSComctlLib.TreeRelationshipConstants.tvwChild, "MI", GGlobal.MMessage.FindMessage(1, EMessage.EMlblFINI))
+        Me.TVFiles.Nodes.Add(, , "S", GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFMessages))
+        Me.TVFiles.Nodes.Add(, , "T", GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFData))
+        Me.TVFiles.Nodes.Add("T", MSComctlLib.TreeRelationshipConstants.tvwChild, "TA", GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFAdmin))
+        Me.TVFiles.Nodes.Add("T", MSComctlLib.TreeRelationshipConstants.tvwChild, "TB", GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFLocalDB))
+        Me.TVFiles.Nodes.Add("T", MSComctlLib.TreeRelationshipConstants.tvwChild, "TN", GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFLocalINI))
+        Me.TVFiles.Nodes.Add("T", MSComctlLib.TreeRelationshipConstants.tvwChild, "TD", GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFDB))
+        Me.TVFiles.Nodes.Add("T", MSComctlLib.TreeRelationshipConstants.tvwChild, "TI", GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFINI))
+        Me.TVFiles.Nodes.Add("T", MSComctlLib.TreeRelationshipConstants.tvwChild, "TW", GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFWordDB))
+        Me.TVFiles.Nodes.Add(, , "M", GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFModels))
+        Me.TVFiles.Nodes.Add("M", MSComctlLib.TreeRelationshipConstants.tvwChild, "MA", GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFAdmin))
+        Me.TVFiles.Nodes.Add("M", MSComctlLib.TreeRelationshipConstants.tvwChild, "MB", GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFLocalDB))
+        Me.TVFiles.Nodes.Add("M", MSComctlLib.TreeRelationshipConstants.tvwChild, "MN", GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFLocalINI))
+        Me.TVFiles.Nodes.Add("M", MSComctlLib.TreeRelationshipConstants.tvwChild, "MD", GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFDB))
+        Me.TVFiles.Nodes.Add("M", MSComctlLib.TreeRelationshipConstants.tvwChild, "MI", GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMlblFINI))
 
 
         Me.TVFiles.SelectedItem = Me.TVFiles.Nodes.Item("S")
@@ -458,7 +455,7 @@ Friend Class frmInfo
                 BasicFile.Path = efd.FileName
                 bExist = BasicFile.IsAccessible(False)
                 If bExist Then
-                    bOk = GUI.GMessageBox.Question(GGlobal.MMessage.FindMessage(1, EMessage.EMmsgFileExist), GGlobal.MMessage.FindMessage(1, EMessage.EMmsgtitleFileExist), MsgBoxStyle.YesNo) = MsgBoxResult.No
+                    bOk = GUI.GMessageBox.Question(GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMmsgFileExist), GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMmsgtitleFileExist), MsgBoxStyle.YesNo) = MsgBoxResult.No
                 Else
                     bOk = False
                 End If
@@ -524,7 +521,7 @@ Friend Class frmInfo
                     FileLine.Flush()
                     FileLine.Close()
                     FileLine.Dispose()
-                    GUI.GMessageBox.Exclamation(GGlobal.MMessage.FindMessage(1, EMessage.EMmsgExportOK), GGlobal.MMessage.FindMessage(1, EMessage.EMmsgTitleExportOK))
+                    GUI.GMessageBox.Exclamation(GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMmsgExportOK), GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMmsgTitleExportOK))
                 End If
             End If
         End If
@@ -873,8 +870,8 @@ Friend Class frmInfo
                 FileDateTime = BasicFile.GetFileDateTime()
                 item.SubItems(5) = FileDateTime.DateTimeFormatString()
             Else
-                item.SubItems(1) = GGlobal.MMessage.FindMessage(1, EMessage.EMerrNotFound)
-                item.SubItems(2) = IIf(NecessaryVersion <> "", NecessaryVersion, GGlobal.MMessage.FindMessage(1, EMessage.EMerrNotFound))
+                item.SubItems(1) = GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMerrNotFound)
+                item.SubItems(2) = IIf(NecessaryVersion <> "", NecessaryVersion, GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMerrNotFound))
             End If
         End If
 
@@ -921,7 +918,7 @@ Friend Class frmInfo
 
     Private Function GetAllDisplayString() As String
         Dim builder As StringBuilder = New StringBuilder()
-        Dim header As String = GGPLApplication_definst.GetProductName() & " - " & GGlobal.MMessage.FindMessage(1, EMessage.EMCaption) & " " & GBasicCS.GG7.GetAppInstallVersion()
+        Dim header As String = GGPLApplication_definst.GetProductName() & " - " & GGlobal.MMessage.FindMessage(MyDomain, EMessage.EMCaption) & " " & GBasicCS.GG7.GetAppInstallVersion()
         ' The underline is as long as the header, one "=" per character.
         builder.Append(header + vbCrLf + (New String("="c, header.Length)) + vbCrLf + vbCrLf)
 
@@ -948,7 +945,7 @@ Friend Class frmInfo
         ' folder.
         If (System.Environment.OSVersion.Version.Major = 6 And System.Environment.OSVersion.Version.Minor >= 1) Or (System.Environment.OSVersion.Version.Major > 6) Then
             Try
-                MsgBox(GGlobal.MMessage.FindMessage(1, EMessage.msgPinTaskBar))
+                MsgBox(GGlobal.MMessage.FindMessage(MyDomain, EMessage.msgPinTaskBar))
                 ' The path is quoted so a path with spaces stays one argument.
                 Process.Start("explorer.exe", "/select,""" + exePath + """")
             Catch ex As Exception
@@ -961,7 +958,7 @@ Friend Class frmInfo
             Dim ShortcutFolder As String
             Dim ShortcutPath As String
 
-            ShortcutName = GGlobal.MMessage.FindMessage(1, EMessage.TraceCompilationShorcutDescription)
+            ShortcutName = GGlobal.MMessage.FindMessage(MyDomain, EMessage.TraceCompilationShorcutDescription)
             ShortcutFolder = System.IO.Path.Combine(System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Microsoft\Internet Explorer\Quick Launch")
             ' For a message text "Name", the file is "...\Quick Launch\Name.lnk".
             ShortcutPath = System.IO.Path.Combine(ShortcutFolder, ShortcutName) + ".lnk"

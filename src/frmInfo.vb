@@ -390,9 +390,6 @@ Friend Class frmInfo
     ' Load files Information
     '
     Private Sub LoadFilesInfo()
-        Dim FSystem As GDrive
-
-        FSystem = New GDrive
         Cursor = System.Windows.Forms.Cursors.WaitCursor
         ' -1 never equals a node index minus 1, so the call at the end of this method always
         ' reloads the list.
@@ -438,12 +435,10 @@ Friend Class frmInfo
         Dim j As Integer
         Dim subText As String
         Dim BasicFile As GBasicFile
-        Dim Message As GUI.GMessageBox
 
         bOk = True
         Line = New GBString
         BasicFile = New GBasicFile
-        Message = New GUI.GMessageBox()
         ' Default name, e.g. computer "DESK01" gives INFO_DESK01.csv in the temp directory.
         path = "INFO_" & GBasicGBGlobal_definst.GB.FSystem.GetComputerName & ".csv"
         path = GBasicGBGlobal_definst.GB.ConcatDirectoryFile(GBasicGBGlobal_definst.GB.FSystem.GetTempDir(), path)
@@ -603,13 +598,13 @@ Friend Class frmInfo
     ' Put a new Serial Number in the registry
     '
     Private Sub Label1_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Label1.DoubleClick
-        Dim DataBaseName As String
+        Dim SerialNumber As String
         Dim RegUser As RegistryKey
 
         ' Seeded from the seconds since midnight, so the value is a positive integer of up to nine
         ' digits.
         Randomize(Microsoft.VisualBasic.Timer)
-        DataBaseName = CStr(CInt(100000000 * Rnd() + 1))
+        SerialNumber = CStr(CInt(100000000 * Rnd() + 1))
         ' OpenSubKey returns Nothing when the key is missing, and the method stops there.
         RegUser = Registry.Users.OpenSubKey(".Default\Software\IXNOREL", True)
 
@@ -618,7 +613,7 @@ Friend Class frmInfo
             Exit Sub
         End If
 
-        RegUser.SetValue("LockKey", DataBaseName)
+        RegUser.SetValue("LockKey", SerialNumber)
         RegUser.Close()
         Dim LockKey As GBString = New GBString()
         ' The key is reread through GB so the label shows what the rest of the program reads.
@@ -895,7 +890,7 @@ Friend Class frmInfo
         DisplayFilesInfo = Nothing
     End Function
 
-    Private Sub cmdPrint_Click_(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
+    Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
         Cursor = System.Windows.Forms.Cursors.WaitCursor
         ' Prints the same text that Save As writes.
         GUI.GGUI.PrintText(GetAllDisplayString(), New Font("Courier New", 10), "", True)
